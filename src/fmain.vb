@@ -109,7 +109,7 @@ Public Class fmain
                 INTER = INTER / 60000
             Catch ex As Exception
                 'REM: if any error then default = 10 minutes
-                INTER = 600
+                INTER = 10
             End Try
             ' Whatever follows the third '>' is the auto-scan flag, "y" when scanning was started
             ' and "n" when it was stopped.
@@ -459,12 +459,12 @@ Public Class fmain
             ' 0.
             v_p = 100 'initializing it again; .............
             tmrBack.Enabled = False
+            Me.ShowIcon = False
+            Me.ShowInTaskbar = False
             Me.Hide()
             ' 1 converts to True. This lets showme bring the window back.
             back = 1
             Me.Opacity = 1
-            Me.ShowIcon = False
-            Me.ShowInTaskbar = False
             notify.ShowBalloonTip(50, "NetSNSOR!", "Click to bring back...", ToolTipIcon.Info)
         End If
     End Sub
