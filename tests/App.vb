@@ -56,7 +56,10 @@ Friend Module App
                                        failure = ex
                                    End Try
                                    main.Close()
-                                   main.Dispose()
+                                   ' Mono leaves the tray balloon of Background Mode open past the
+                                   ' form, and closing it at exit, once the display is gone, crashes
+                                   ' the test program. A second Dispose closes it now.
+                                   main.notify.Dispose()
                                End Sub
         shown.Start()
         NetCheck.My.MyApplication.Main(New String() {})
