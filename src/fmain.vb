@@ -58,7 +58,7 @@ Public Class fmain
             Button1.Text = "Start"
         Else
             'REM: we have to start the scanning : button was used before as well.
-            save("y", 1) 'to say that on startup NEXT TIME...DO START automatically scanning..
+            If Not save("y", 1) Then Exit Sub 'to say that on startup NEXT TIME...DO START automatically scanning..
             pgrwork.Value = 0
             lblStatus.BackColor = Color.LimeGreen
             status = True
@@ -287,6 +287,7 @@ Public Class fmain
 
     Private Sub btnFILE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFILE.Click
         open.Title = "Select file to execute:"
+        open.FileName = "" 'a cancel then leaves it empty
         open.Filter = "All files|*.*"
         open.ShowDialog()
         If Not open.FileName = "" Then
@@ -297,6 +298,7 @@ Public Class fmain
     End Sub
     Private Sub btnWAV_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWAV.Click
         open.Title = "Select WAV file to play:"
+        open.FileName = "" 'a cancel then leaves it empty
         open.Filter = "WAV files|*.wav"
         open.ShowDialog()
         If Not open.FileName = "" Then
@@ -440,7 +442,7 @@ Public Class fmain
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         'Saves the details.. for next boot
-        If save("n", 1) Then
+        If save(If(status, "y", "n"), 1) Then 'keeps the auto-scan flag of a running scan
             MsgBox("Saved.")
         End If
     End Sub
@@ -492,6 +494,7 @@ Public Class fmain
             If check = 1 Then
                 If MsgBox("The FILE TO BE EXECUTED doesnot exist." & vbNewLine & "Continue anyway?", MsgBoxStyle.YesNo) = vbYes Then
                     file = ""
+                    a_file = False
                 Else
                     txtFile.SelectAll()
                     txtFile.Focus()
@@ -506,6 +509,7 @@ Public Class fmain
             If check = 1 Then
                 If MsgBox("The WAV FILE doesnot exist." & vbNewLine & "Continue anyway?", MsgBoxStyle.YesNo) = vbYes Then
                     WAV = ""
+                    a_wav = False
                 Else
                     txtWAV.SelectAll()
                     txtWAV.Focus()
@@ -514,11 +518,16 @@ Public Class fmain
             End If
         End If
         If Not txtINTER.Text = "" Then
-            INTER = CInt(txtINTER.Text) * 60 * 1000
+            Try
+                INTER = CInt(txtINTER.Text) * 60 * 1000
+            Catch ex As Exception
+                INTER = 0
+            End Try
         Else
             INTER = 600000
         End If
-        ' A zero or negative interval falls back to 600000 ms, which is 10 minutes.
+        ' A zero or negative interval, text that is not a number, or more minutes than the timer
+        ' can hold falls back to 600000 ms, which is 10 minutes.
         If INTER <= 0 Then
             INTER = 600000
             txtINTER.Text = "10"
@@ -548,6 +557,7 @@ Public Class fmain
                     rg = My.Computer.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Run")
                     rg.SetValue(Application.ProductName, """" & Application.ExecutablePath & """")
                 End If
+                rg.Close()
                 MsgBox("DONE!")
             Else
             End If

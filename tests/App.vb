@@ -95,8 +95,8 @@ Friend Module App
     End Function
 
     ''' <summary>
-    ''' Answers the next dialogs in order: a button's text for a message box, a path for the file
-    ''' dialog.
+    ''' Answers the next dialogs in order: a button's text for a message box, a path or Cancel for
+    ''' the file dialog.
     ''' </summary>
     Sub Answer(ByVal ParamArray answers As String())
         Dim left As New Queue(Of String)(answers)
@@ -109,7 +109,7 @@ Friend Module App
                                Dim reply As String = left.Dequeue()
                                If left.Count = 0 Then t.Dispose()
                                Dim name As ComboBox = dialog.Controls.OfType(Of ComboBox)().FirstOrDefault(Function(c) c.Focused)
-                               If name IsNot Nothing Then
+                               If name IsNot Nothing AndAlso reply <> "Cancel" Then
                                    name.Text = reply
                                    reply = "Open"
                                End If

@@ -27,6 +27,9 @@ Public Class JobTests
                 f.btnFILE.PerformClick()
                 Answer(wav)
                 f.btnWAV.PerformClick()
+                Answer("Cancel")
+                f.btnFILE.PerformClick()
+                Assert.Equal(script, f.txtFile.Text)
                 f.txtINTER.Text = "5"
                 Answer("OK")
                 f.btnSave.PerformClick()
@@ -41,6 +44,10 @@ Public Class JobTests
     <Fact>
     Sub StartAndStopRunTheTimedChecksAndSaveTheFlag()
         Run(Sub(f)
+                Answer("No")
+                f.Button1.PerformClick()
+                Assert.Equal("Status: Not Running.", f.lblStatus.Text)
+                Assert.False(f.tmr.Enabled)
                 Answer("Yes", "Yes")
                 f.Button1.PerformClick()
                 Assert.Equal({"Status: Running.", "Stop"}, {f.lblStatus.Text, f.Button1.Text})

@@ -23,7 +23,7 @@ Public Class RuleTests
                 f.TabControl1.SelectedIndex = 1
                 f.txtFile.Text = script
                 f.txtWAV.Text = wav
-                For Each minutes As String In {"", "0"}
+                For Each minutes As String In {"", "0", "x", "99999"}
                     f.txtINTER.Text = minutes
                     Answer("OK")
                     f.btnSave.PerformClick()
