@@ -93,16 +93,16 @@ Public Class fmain
         showme()
         If My.Computer.FileSystem.FileExists(Application.StartupPath & "\" & "NetSNSORsetts.nck") Then
 
-            Dim hm1, hm2, hm3 As Integer
-            Dim eksar As String
-            eksar = dec(My.Computer.FileSystem.ReadAllText(Application.StartupPath & "\" & "NetSNSORsetts.nck"))
-            hm1 = InStr(1, eksar, ">", CompareMethod.Text)
-            file = Mid(eksar, 1, hm1 - 1)
-            hm2 = InStr(hm1 + 1, eksar, ">", CompareMethod.Text)
-            WAV = Mid(eksar, hm1 + 1, hm2 - hm1 - 1)
-            hm3 = InStr(hm2 + 1, eksar, ">", CompareMethod.Text)
+            Dim sep1, sep2, sep3 As Integer
+            Dim saved As String
+            saved = dec(My.Computer.FileSystem.ReadAllText(Application.StartupPath & "\" & "NetSNSORsetts.nck"))
+            sep1 = InStr(1, saved, ">", CompareMethod.Text)
+            file = Mid(saved, 1, sep1 - 1)
+            sep2 = InStr(sep1 + 1, saved, ">", CompareMethod.Text)
+            WAV = Mid(saved, sep1 + 1, sep2 - sep1 - 1)
+            sep3 = InStr(sep2 + 1, saved, ">", CompareMethod.Text)
             Try
-                INTER = CLng(Mid(eksar, hm2 + 1, hm3 - hm2 - 1))
+                INTER = CLng(Mid(saved, sep2 + 1, sep3 - sep2 - 1))
                 ' Turns the saved milliseconds back into the minutes shown in txtINTER, so 600000
                 ' becomes 10. The division yields a Double that is rounded into the Long, so 90000
                 ' becomes 2, not 1.
@@ -113,7 +113,7 @@ Public Class fmain
             End Try
             ' Whatever follows the third '>' is the auto-scan flag, "y" when scanning was started
             ' and "n" when it was stopped.
-            yn = Mid(eksar, hm3 + 1, eksar.Length - hm3) 'read the remaining as y or n
+            yn = Mid(saved, sep3 + 1, saved.Length - sep3) 'read the remaining as y or n
             If Not file = "" Then
                 txtFile.Text = file
                 a_file = True
