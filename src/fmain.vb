@@ -317,60 +317,56 @@ Public Class fmain
     ''' position 1 becomes 44 (',') and 'B' (66) at position 2 becomes 40 ('('). Any change here has
     ''' to be mirrored in dec, or saved settings will no longer read back.
     ''' </summary>
-    Function enc(ByVal seesav As String) As String
+    Function enc(ByVal plain As String) As String
         'input: string to be encoded
-        Dim o As Integer
-        Dim nyum As Integer = seesav.Length
-        Dim tosav As String
-        Dim i(nyum + 10) As Integer, sai(nyum + 10), kb(nyum + 10) As String
-        Dim paskd As Integer
-        tosav = ""
-        For paskd = 1 To nyum
-            i(paskd) = Asc(Mid$(seesav, paskd, 1))
-            o = i(paskd)
-            If paskd Mod 4 = 0 Then
-                sai(paskd) = Chr(i(paskd) - 10)
-            ElseIf paskd Mod 3 = 0 Then
-                sai(paskd) = Chr(i(paskd) - 5)
-            ElseIf paskd Mod 2 = 0 Then
-                sai(paskd) = Chr(i(paskd) - 26)
+        Dim length As Integer = plain.Length
+        Dim coded As String
+        Dim codes(length + 10) As Integer, chars(length + 10) As String
+        Dim i As Integer
+        coded = ""
+        For i = 1 To length
+            codes(i) = Asc(Mid$(plain, i, 1))
+            If i Mod 4 = 0 Then
+                chars(i) = Chr(codes(i) - 10)
+            ElseIf i Mod 3 = 0 Then
+                chars(i) = Chr(codes(i) - 5)
+            ElseIf i Mod 2 = 0 Then
+                chars(i) = Chr(codes(i) - 26)
             Else
-                sai(paskd) = Chr(i(paskd) - 21)
+                chars(i) = Chr(codes(i) - 21)
             End If
-            tosav = tosav & sai(paskd)
+            coded = coded & chars(i)
         Next
-        enc = tosav
+        enc = coded
     End Function
     ''' <summary>
     ''' Reverses enc position by position, so the tests must stay in the same order (mod 4, then mod
     ''' 3, then mod 2) with the same amounts added back. Position 12 is caught by mod 4 and gets
     ''' +10, and position 6 is caught by mod 3 and gets +5.
     ''' </summary>
-    Function dec(ByVal pas As String) As String
-        Dim o As Integer
-        Dim nyum As Integer = pas.Length
-        Dim done As String = ""
-        Dim asci(nyum + 10) As Integer, sai(nyum + 10), kb(nyum + 10) As String
-        For i = 1 To nyum
+    Function dec(ByVal coded As String) As String
+        Dim length As Integer = coded.Length
+        Dim plain As String = ""
+        Dim codes(length + 10) As Integer, chars(length + 10) As String
+        For i = 1 To length
 
-            asci(i) = Asc(Mid(pas, i, 1))
-            o = asci(i)
+            codes(i) = Asc(Mid(coded, i, 1))
             If i Mod 4 = 0 Then
-                sai(i) = Chr(asci(i) + 10)
+                chars(i) = Chr(codes(i) + 10)
 
             ElseIf i Mod 3 = 0 Then
-                sai(i) = Chr(asci(i) + 5)
+                chars(i) = Chr(codes(i) + 5)
 
             ElseIf i Mod 2 = 0 Then
-                sai(i) = Chr(asci(i) + 26)
+                chars(i) = Chr(codes(i) + 26)
 
             Else
-                sai(i) = Chr(asci(i) + 21)
+                chars(i) = Chr(codes(i) + 21)
 
             End If
-            done = done & sai(i)
+            plain = plain & chars(i)
         Next
-        dec = done
+        dec = plain
     End Function
     Private Sub writelog(ByVal s As String)
         Try
