@@ -6,11 +6,8 @@ Public Class fmain
     Private Function CheckNet() As Boolean
         Dim request As System.Net.WebRequest
         Dim response As System.Net.WebResponse
-        Dim url As String
-        url = "http://www.google.com/"
-        Dim uri As Uri = New Uri(url)
 
-        request = System.Net.WebRequest.Create(uri)
+        request = System.Net.WebRequest.Create(New Uri("http://www.google.com/"))
         ' A server that does not answer within 15 seconds counts as no connection, because the
         ' timeout exception is caught below.
         request.Timeout = 15000 'millisecond
@@ -213,9 +210,7 @@ Public Class fmain
     ''' backy_ProgressChanged.
     ''' </summary>
     Private Sub backy_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles backy.DoWork
-        Dim ans As Boolean
-        ans = CheckNet()
-        If ans Then
+        If CheckNet() Then
             ' The progress value is used as a flag, where 1 means connected and 0 means not
             ' connected. It is not a percentage.
             backy.ReportProgress(1)
@@ -226,7 +221,6 @@ Public Class fmain
 
     Private Sub backy_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles backy.ProgressChanged
 
-        Dim wls As String = ""
         If e.ProgressPercentage = 1 Then
             'Internet connection found
             Me.lblcomm.Text = "Internet connection found!!     ---   " & Now & vbNewLine & vbNewLine & "No action taken."
@@ -262,9 +256,8 @@ Public Class fmain
                 Me.lblcomm.Text = Me.lblcomm.Text & vbNewLine & "WAV not played."
             End If
         End If
-        wls = Me.lblcomm.Text
         ' Needs logwriter, which is opened in fmain_Load, to already exist.
-        writelog(wls)
+        writelog(Me.lblcomm.Text)
         pgrwork.Style = ProgressBarStyle.Blocks
         pgrwork.Value = 100
         ' Restarts the countdown only after the result is in, so the time spent on the check is
@@ -379,11 +372,9 @@ Public Class fmain
         End Try
     End Sub
     Private Function datetime() As String
-        Dim stime As String
         ' Uses '-' between the time parts because ':' is not allowed in Windows file names. There
         ' is no zero padding, so 9 o'clock is written as 9, not 09.
-        stime = Now.Month & "." & Now.Day & "." & Now.Year & " " & Now.Hour & "-" & Now.Minute & "-" & Now.Second
-        Return stime
+        Return Now.Month & "." & Now.Day & "." & Now.Year & " " & Now.Hour & "-" & Now.Minute & "-" & Now.Second
     End Function
     Private Sub notify_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles notify.MouseClick
         'when icon is clicked, we need to make me visible
@@ -460,8 +451,8 @@ Public Class fmain
             Me.ShowIcon = False
             Me.ShowInTaskbar = False
             Me.Hide()
-            ' 1 converts to True. This lets showme bring the window back.
-            back = 1
+            ' This lets showme bring the window back.
+            back = True
             Me.Opacity = 1
             notify.ShowBalloonTip(50, "NetSNSOR!", "Click to bring back...", ToolTipIcon.Info)
         End If
