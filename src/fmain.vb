@@ -439,14 +439,14 @@ Public Class fmain
         hideme()
     End Sub
     Private Sub tmrBack_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrBack.Tick
-        Static v_p As Integer = 100
-        Me.Opacity = v_p / 100
-        v_p = v_p - 10
-        If v_p <= 0 Then
+        Static percent As Integer = 100
+        Me.Opacity = percent / 100
+        percent = percent - 10
+        If percent <= 0 Then
             tmrVisual.Stop()
-            ' v_p is Static, so it must be set back to 100 or the next fade-out would begin from
-            ' 0.
-            v_p = 100 'initializing it again; .............
+            ' percent is Static, so it must be set back to 100 or the next fade-out would begin
+            ' from 0.
+            percent = 100 'initializing it again; .............
             tmrBack.Enabled = False
             Me.ShowIcon = False
             Me.ShowInTaskbar = False
