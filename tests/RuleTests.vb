@@ -1,5 +1,5 @@
 ''' <summary>
-''' The rules that the jobs rest on: the settings file's enc/dec, the interval, Save!'s prompts and
+''' The rules that the features rest on: the settings file's enc/dec, the interval, Save!'s prompts and
 ''' the check's branches.
 ''' </summary>
 Public Class RuleTests

@@ -1,9 +1,9 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' One test for each job of the program, started and used as its users do.
+''' One test for each feature of the program, started and used as its users do.
 ''' </summary>
-Public Class JobTests
+Public Class FeatureTests
     Sub New()
         Reset()
     End Sub
